@@ -55,7 +55,7 @@ Module Export
             End If
 
         Loop
-        For Each tab In Datei1.Worksheets
+        For Each tab As Object In Datei1.Worksheets
             ' This is a substring match, so a sheet whose name only contains Tabelle1 also counts.
             ' The first match in sheet order is used.
             If tab.Name.ToString.IndexOf("Tabelle1") > -1 Then

@@ -368,6 +368,7 @@ Module GlobalVars
     Friend isDemoLizenz As Boolean = False
     Friend stufe As String = ""
     Friend licensString As String = ""
+    Friend lizenzierteKomponenten As String = ""
     Friend noOfLicences As Integer = 0
     Friend DATA_MDB, DATA_MDB_RT, DATA_MDB_RTN As String
     Friend crx_lib As String

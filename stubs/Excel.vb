@@ -1,0 +1,145 @@
+Imports ClosedXML.Excel
+
+''' <summary>
+''' Stand-in for Microsoft Excel's COM automation, which this machine does not have. CreateObject
+''' ("Excel.Application") finds this class by its ProgId. It has only the members that
+''' exportToExcel calls and writes real .xlsx workbooks through ClosedXML. A new workbook has one
+''' sheet "Tabelle1", as a German Excel makes it.
+''' </summary>
+<Runtime.InteropServices.ProgId("Excel.Application")>
+Public Class ExcelApplication
+    Friend aktiveMappe As ExcelWorkbook
+
+    Public ReadOnly Property Workbooks As New ExcelWorkbooks(Me)
+
+    Public ReadOnly Property Application As ExcelApplication
+        Get
+            Return Me
+        End Get
+    End Property
+
+    Public ReadOnly Property ActiveSheet As ExcelWorksheet
+        Get
+            Dim blatt As IXLWorksheet = aktiveMappe.mappe.Worksheets.FirstOrDefault(Function(b) b.TabActive)
+            Return New ExcelWorksheet(If(blatt, aktiveMappe.mappe.Worksheet(1)))
+        End Get
+    End Property
+
+    Public Sub Quit()
+        aktiveMappe = Nothing
+    End Sub
+End Class
+
+Public Class ExcelWorkbooks
+    Private ReadOnly anwendung As ExcelApplication
+
+    Friend Sub New(ByVal anwendung As ExcelApplication)
+        Me.anwendung = anwendung
+    End Sub
+
+    Public Function Add() As ExcelWorkbook
+        Dim mappe As New XLWorkbook
+        mappe.AddWorksheet("Tabelle1")
+        anwendung.aktiveMappe = New ExcelWorkbook(mappe)
+        Return anwendung.aktiveMappe
+    End Function
+
+    Public Function Open(ByVal datei As String) As ExcelWorkbook
+        anwendung.aktiveMappe = New ExcelWorkbook(New XLWorkbook(datei))
+        Return anwendung.aktiveMappe
+    End Function
+End Class
+
+Public Class ExcelWorkbook
+    Friend ReadOnly mappe As XLWorkbook
+
+    Friend Sub New(ByVal mappe As XLWorkbook)
+        Me.mappe = mappe
+    End Sub
+
+    Public ReadOnly Property Worksheets As List(Of ExcelWorksheet)
+        Get
+            Return mappe.Worksheets.Select(Function(b) New ExcelWorksheet(b)).ToList()
+        End Get
+    End Property
+
+    Public Sub Save()
+        mappe.Save()
+    End Sub
+
+    Public Sub SaveAs(ByVal datei As String)
+        mappe.SaveAs(datei)
+    End Sub
+
+    Public Sub Close(Optional ByVal saveChanges As Boolean = False)
+        If saveChanges Then mappe.Save()
+        mappe.Dispose()
+    End Sub
+End Class
+
+Public Class ExcelWorksheet
+    Private ReadOnly blatt As IXLWorksheet
+
+    Friend Sub New(ByVal blatt As IXLWorksheet)
+        Me.blatt = blatt
+    End Sub
+
+    Public ReadOnly Property Name As String
+        Get
+            Return blatt.Name
+        End Get
+    End Property
+
+    Public Function Cells(ByVal row As Integer, ByVal column As Integer) As ExcelRange
+        Return New ExcelRange(blatt.Cell(row, column))
+    End Function
+End Class
+
+Public Class ExcelRange
+    Private ReadOnly zelle As IXLCell
+
+    Friend Sub New(ByVal zelle As IXLCell)
+        Me.zelle = zelle
+    End Sub
+
+    Public Property Value As Object
+        Get
+            Return zelle.Value
+        End Get
+        Set(ByVal value As Object)
+            zelle.Value = value
+        End Set
+    End Property
+
+    Public ReadOnly Property Font As ExcelFont
+        Get
+            Return New ExcelFont(zelle.Style.Font)
+        End Get
+    End Property
+End Class
+
+Public Class ExcelFont
+    Private ReadOnly schrift As IXLFont
+
+    Friend Sub New(ByVal schrift As IXLFont)
+        Me.schrift = schrift
+    End Sub
+
+    Public WriteOnly Property Bold As Boolean
+        Set(ByVal value As Boolean)
+            schrift.Bold = value
+        End Set
+    End Property
+
+    Public WriteOnly Property Name As String
+        Set(ByVal value As String)
+            schrift.FontName = value
+        End Set
+    End Property
+
+    Public WriteOnly Property Size As Double
+        Set(ByVal value As Double)
+            schrift.FontSize = value
+        End Set
+    End Property
+End Class
