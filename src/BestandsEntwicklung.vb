@@ -84,8 +84,8 @@ Module BestandsEntwicklung
 
         If GlobalVars.globRT2018G Then cmbRichttafel.Items.Add("Heubeck2018G")
         If GlobalVars.globRT2005G Then cmbRichttafel.Items.Add("Heubeck2005G")
-        If GlobalVars.globRT2005G Then cmbRichttafel.Items.Add("Heubeck1998")
-        If Not GlobalVars.globRT2005G And Not GlobalVars.globRT2005G And Not GlobalVars.globRT2018G Or GlobalVars.isDebugMode Then
+        If GlobalVars.globRT98Tafel Then cmbRichttafel.Items.Add("Heubeck1998")
+        If Not GlobalVars.globRT98Tafel And Not GlobalVars.globRT2005G And Not GlobalVars.globRT2018G Or GlobalVars.isDebugMode Then
             cmbRichttafel.Items.Add("DemoRichttafel")
         End If
         While cEnumerator.MoveNext

@@ -15,12 +15,12 @@ WITH RECURSIVE a(x) AS (SELECT 0 UNION ALL SELECT x + 1 FROM a WHERE x < 115) IN
 CREATE TABLE rt.Richttafeln (Name TEXT);
 INSERT INTO rt.Richttafeln VALUES ('Betriebstafel'), ('Tafel mit Leerzeichen'), ('Heubeck1998');
 CREATE TABLE rt.Betriebstafel (Jahr INTEGER, qxg REAL, qyg REAL);
-INSERT INTO rt.Betriebstafel SELECT x, x / 400.0, x / 500.0 FROM alter_;
+INSERT INTO rt.Betriebstafel SELECT x, x / 300.0, x / 400.0 FROM alter_;
 
 CREATE TABLE rtn.DemoRichttafel (Jahr INTEGER, qxg REAL, qyg REAL);
 INSERT INTO rtn.DemoRichttafel SELECT x, x / 1000.0, x / 2000.0 FROM alter_;
 CREATE TABLE rtn.Heubeck1998 (Jahr INTEGER, qxg REAL, qyg REAL);
-INSERT INTO rtn.Heubeck1998 SELECT x, x / 800.0, x / 1600.0 FROM alter_;
+INSERT INTO rtn.Heubeck1998 SELECT x, x / 500.0, x / 900.0 FROM alter_;
 
 -- Generation tables by birth year y: beispieldaten.sh makes M<y>/W<y> (y up to 2015) and
 -- 2018M<y>/2018W<y> (y up to 2050) from these.
@@ -29,4 +29,4 @@ CREATE TEMP TABLE g2018 (y INTEGER, flds INTEGER, mg REAL, mr REAL, wg REAL, wr 
 WITH RECURSIVE j(y) AS (SELECT 1930 UNION ALL SELECT y + 1 FROM j WHERE y < 2050)
 INSERT INTO g2018 SELECT y, x, (x + (y - 1900) / 20.0) / 1000, (x + (y - 1900) / 20.0) / 500,
     (x + (y - 1900) / 20.0) / 2000, (x + (y - 1900) / 20.0) / 1000 FROM j, alter_;
-INSERT INTO g2005 SELECT y, flds, (flds + (y - 1900) / 10.0) / 1000, (flds + (y - 1900) / 10.0) / 2000 FROM g2018 WHERE y <= 2015;
+INSERT INTO g2005 SELECT y, flds, (flds + (y - 1900) / 10.0) / 700, (flds + (y - 1900) / 10.0) / 1400 FROM g2018 WHERE y <= 2015;
