@@ -72,7 +72,6 @@ Public Class ExcelWorkbook
     End Sub
 
     Public Sub Close(Optional ByVal saveChanges As Boolean = False)
-        If saveChanges Then mappe.Save()
         mappe.Dispose()
     End Sub
 End Class

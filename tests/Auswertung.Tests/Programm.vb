@@ -11,6 +11,10 @@ Module Programm
     ''' <summary>The sample client database.</summary>
     Friend ReadOnly Beispiel As String = IO.Path.Combine(IO.Path.GetTempPath(), "hpr-test", "Beispiel.mdb")
 
+    ''' <summary>
+    ''' The program reads its arguments with Command(), which Mono takes from the runtime's
+    ''' argument list: the test sets that list as the host would start the program.
+    ''' </summary>
     <DllImport("__Internal")>
     Private Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv As String()) As Integer
     End Function
@@ -31,15 +35,15 @@ Module Programm
     ''' The licence stand-in grants nothing, so the test sets the licence globals itself and
     ''' passes an empty licence string, which readLicenceProperties leaves alone.
     ''' </summary>
-    Friend Function Starten(ByVal standard As String, ByVal rt2018G As Boolean, ByVal rt2005G As Boolean, ByVal rt98 As Boolean,
-                            Optional ByVal db As String = Nothing) As frmBestand
+    Friend Function Starten(ByVal standard As String, ByVal rt2018G As Boolean, ByVal rt2005G As Boolean, ByVal rt98 As Boolean) As frmBestand
         glob_bestandsHochrechnung = True
         globRT2018G = rt2018G
         globRT2005G = rt2005G
         globRT98Tafel = rt98
         defaultRichttafel = standard
+        ' PrConst.init fills it at each start, which the program does once.
         HPRDB.provider.Clear()
-        mono_runtime_set_main_args(2, {"Auswertung.exe", "INI=;DB=" & If(db, Beispiel)})
+        mono_runtime_set_main_args(2, {"Auswertung.exe", "INI=;DB=" & Beispiel})
         Dim f As frmBestand = Global.Auswertung.My.MyProject.Forms.frmBestand
         f.Show()
         Return f
