@@ -89,18 +89,15 @@ Namespace HPRDB
         End Function
 
         ''' <summary>
-        ''' Runs a statement that returns no rows and gives the number of rows it changed.
+        ''' Runs a statement that returns no rows. schalter is taken as the callers pass it.
         ''' </summary>
-        Friend Function CallSQL(ByVal sql As String, ByVal mitMeldung As Boolean, ByVal leaveOpen As Boolean) As Integer
+        Friend Sub CallSQL(ByVal sql As String, ByVal schalter As Boolean, ByVal leaveOpen As Boolean)
             Try
-                Return befehl(sql).ExecuteNonQuery()
-            Catch ex As Exception
-                If mitMeldung Then MsgBox(ex.Message, MsgBoxStyle.Exclamation, header)
-                Return -1
+                befehl(sql).ExecuteNonQuery()
             Finally
                 If Not leaveOpen Then CloseConn()
             End Try
-        End Function
+        End Sub
     End Class
 
     ''' <summary>
