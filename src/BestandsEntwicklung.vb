@@ -9,7 +9,7 @@ Module BestandsEntwicklung
 
     Private mandanten As Collection
     ''' <summary>
-    ''' Set only in init, from the table selected when init runs.
+    ''' Set in init and again by ladeRichttafel, from the generation table in use.
     ''' </summary>
     Private maxGebJahrHPRHN As Integer = 2015
 
@@ -124,6 +124,7 @@ Module BestandsEntwicklung
 
         Select Case richttafel.ToLower
             Case "Heubeck2018G".ToLower
+                maxGebJahrHPRHN = 2050
                 ' Later birth years use the table of maxGebJahrHPRHN. Example: with the limit
                 ' 2050, a person born 2060 uses the 2050 table.
                 If Year(gebDat) > maxGebJahrHPRHN Then
@@ -151,6 +152,7 @@ Module BestandsEntwicklung
                 Next datarow
                 gebJahr.Add(richttafelWert, schluessel & richttafel)
             Case "Heubeck2005G".ToLower
+                maxGebJahrHPRHN = 2015
                 If Year(gebDat) > maxGebJahrHPRHN Then
                     richttafelJahr = maxGebJahrHPRHN
                 Else
@@ -249,8 +251,8 @@ Module BestandsEntwicklung
         Try
 
 
-            globfrmBestand.Enabled = False
             startJahr = CInt(txtStartjahr.Text.Trim)
+            globfrmBestand.Enabled = False
             Try
                 Cursor.Current = Cursors.WaitCursor
 
@@ -301,7 +303,7 @@ Module BestandsEntwicklung
                     korrFaktor = 1
                 End If
 
-                If korrFaktor = 0 Then
+                If korrFaktor <= 0 Then
 
                     show_msg("Bei einem Korr. Faktor von -100% ist die Sterbewahrscheinlichkeit genau 0. Deshalb darf der Korr.Faktor nicht kleiner werden.", , , MsgBoxStyle.Exclamation)
 

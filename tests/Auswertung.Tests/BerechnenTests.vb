@@ -11,12 +11,12 @@ Public Class BerechnenTests
         f.Close()
     End Sub
 
-    Private Function Berechnen(ByVal mandant As String, ByVal tafel As String, Optional ByVal startjahr As Integer = 2026,
+    Private Function Berechnen(ByVal mandant As String, ByVal tafel As String, Optional ByVal startjahr As String = "2026",
                                Optional ByVal korr As String = "0", Optional ByVal anzM As String = "", Optional ByVal alterM As String = "",
                                Optional ByVal anzW As String = "", Optional ByVal alterW As String = "") As List(Of String)
         CType(Feld(f, "Panel3", "cmbMandantBE"), ComboBox).SelectedItem = mandant
         CType(Feld(f, "Panel3", "cmbRichttafel"), ComboBox).SelectedItem = tafel
-        Feld(f, "Panel2", "txtStartjahr").Text = CStr(startjahr)
+        Feld(f, "Panel2", "txtStartjahr").Text = startjahr
         Feld(f, "Panel2", "txtKorrFaktor").Text = korr
         Feld(f, "pnlMISC", "txtAnzJahre").Text = "2"
         Feld(f, "Panel1", "txtZugangAnzM").Text = anzM
@@ -85,11 +85,14 @@ Public Class BerechnenTests
 
     ''' <summary>
     ''' Startjahr 2080: the sample persons are older than 115. Entrants born after 2050 take the
-    ''' tables of 2050: Mann q = (Alter + 7,5) / 1000, Frau q = (Alter + 7,5) / 2000.
+    ''' tables of 2050: Mann q = (Alter + 7,5) / 1000, Frau q = (Alter + 7,5) / 2000. So too when
+    ''' the window opened with Heubeck2005G, whose tables end at 2015.
     ''' </summary>
-    <Fact>
-    Public Sub Berechnen_ZugaengeAbIhremZugangsalter()
-        f = Starten("Heubeck2018G", True, True, True)
+    <Theory>
+    <InlineData("Heubeck2018G")>
+    <InlineData("Heubeck2005G")>
+    Public Sub Berechnen_ZugaengeAbIhremZugangsalter(ByVal standard As String)
+        f = Starten(standard, True, True, True)
         Assert.Empty(Berechnen("Zweckverband Nord", "Heubeck2018G", 2080, anzM:="8", alterM:="20", anzW:="5", alterW:="30"))
         Assert.Equal({8, 0, 0}, {Wert(20, 1), Wert(21, 1), Wert(19, 1)})
         Assert.Equal({8, 7.78, 7.56}, {Wert(20, 3), Wert(21, 3), Wert(22, 3)})
@@ -106,6 +109,13 @@ Public Class BerechnenTests
         globRT2005G = False
         Assert.Equal({meldung}, Berechnen("", tafel, korr:=korr, anzM:=anzM))
         Assert.False(Feld(f, "Panel4", "btnExport").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub Berechnen_ohneStartjahr_FensterBleibtBedienbar()
+        f = Starten("Heubeck2018G", True, True, True)
+        Assert.StartsWith("Fehler in Zeile 362: ", Assert.Single(Berechnen("", "Heubeck2018G", "")))
+        Assert.True(f.Enabled)
     End Sub
 
     <Fact>
