@@ -617,7 +617,7 @@ Module BestandsEntwicklung
             exportToExcel(xlsName, columnHeadings, table, msg)
 
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, columnHeadings)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, header)
 
         Finally
             globfrmBestand.Enabled = True

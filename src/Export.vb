@@ -39,7 +39,8 @@ Module Export
 
 
         If IsNothing(Datei1) = True Then
-            MsgBox("Excel konnte nicht geöffnet werden", MsgBoxStyle.Information, header)
+            MsgBox("Excel konnte nicht geöffnet werden", MsgBoxStyle.Information, Baustein.header)
+            excelanwendung.Application.Quit()
             Exit Sub
         End If
 
@@ -74,7 +75,7 @@ Module Export
 
         '----- Spaltentitel eintragen -----
         For i1 = 0 To UBound(header)
-            tabDarstellung = excelanwendung.ActiveSheet.Cells(1 + lineoffset, i1 + 1 + columnoffset)
+            tabDarstellung = AllgTafel1.Cells(1 + lineoffset, i1 + 1 + columnoffset)
             tabDarstellung.Value = header(i1)
             tabDarstellung = Nothing
 
@@ -93,10 +94,10 @@ Module Export
             For j1 = 0 To UBound(table, 2)
                 ' Data starts at row 4, directly below the titles in row 3. Both start in column B
                 ' because of the two offsets.
-                tabDarstellung = excelanwendung.ActiveSheet.Cells(i1 + 2 + lineoffset, j1 + 1 + columnoffset)
-                ' If a value does not convert to Single, On Error Resume Next skips this
-                ' assignment and the Excel cell stays unchanged.
-                tabDarstellung.Value = Math.Round(CSng(table(i1, j1)), 2)
+                tabDarstellung = AllgTafel1.Cells(i1 + 2 + lineoffset, j1 + 1 + columnoffset)
+                ' Numbers are written rounded to two places, any other value (text, a date, an
+                ' empty value) as it stands.
+                If IsNumeric(table(i1, j1)) Then tabDarstellung.Value = Math.Round(CSng(table(i1, j1)), 2) Else tabDarstellung.Value = table(i1, j1)
                 globfrmBestand.pg.Value += 1
                 tabDarstellung = Nothing
             Next
@@ -119,11 +120,13 @@ Module Export
         tabDarstellung = Nothing
 
 
+        Err.Clear()
         If neueMappeIstGeoeffnet = True Then
             Datei1.Save()
         Else
             Datei1.SaveAs(filePath)
         End If
+        If Err.Number <> 0 Then show_msg("Fehler beim Speichern der Datei '" & filePath & "': " & Err.Description, Nothing, True, MsgBoxStyle.Exclamation)
 
         Datei1.Close()
         excelanwendung.Application.Quit()

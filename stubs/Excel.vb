@@ -8,9 +8,7 @@ Imports ClosedXML.Excel
 ''' </summary>
 <Runtime.InteropServices.ProgId("Excel.Application")>
 Public Class ExcelApplication
-    Friend aktiveMappe As ExcelWorkbook
-
-    Public ReadOnly Property Workbooks As New ExcelWorkbooks(Me)
+    Public ReadOnly Property Workbooks As New ExcelWorkbooks
 
     Public ReadOnly Property Application As ExcelApplication
         Get
@@ -18,35 +16,20 @@ Public Class ExcelApplication
         End Get
     End Property
 
-    Public ReadOnly Property ActiveSheet As ExcelWorksheet
-        Get
-            Dim blatt As IXLWorksheet = aktiveMappe.mappe.Worksheets.FirstOrDefault(Function(b) b.TabActive)
-            Return New ExcelWorksheet(If(blatt, aktiveMappe.mappe.Worksheet(1)))
-        End Get
-    End Property
-
+    ''' <summary>Nothing to end: each workbook is closed on its own.</summary>
     Public Sub Quit()
-        aktiveMappe = Nothing
     End Sub
 End Class
 
 Public Class ExcelWorkbooks
-    Private ReadOnly anwendung As ExcelApplication
-
-    Friend Sub New(ByVal anwendung As ExcelApplication)
-        Me.anwendung = anwendung
-    End Sub
-
     Public Function Add() As ExcelWorkbook
         Dim mappe As New XLWorkbook
         mappe.AddWorksheet("Tabelle1")
-        anwendung.aktiveMappe = New ExcelWorkbook(mappe)
-        Return anwendung.aktiveMappe
+        Return New ExcelWorkbook(mappe)
     End Function
 
     Public Function Open(ByVal datei As String) As ExcelWorkbook
-        anwendung.aktiveMappe = New ExcelWorkbook(New XLWorkbook(datei))
-        Return anwendung.aktiveMappe
+        Return New ExcelWorkbook(New XLWorkbook(datei))
     End Function
 End Class
 

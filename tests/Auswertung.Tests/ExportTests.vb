@@ -46,6 +46,7 @@ Public Class ExportTests
         Assert.Empty(Exportieren("Stadt Beispielhausen"))
         Using mappe As New XLWorkbook(datei)
             mappe.Worksheet("Tabelle1").Cell("A1").Value = "Bestand"
+            mappe.AddWorksheet("Daten").SetTabActive()
             mappe.Save()
         End Using
 
@@ -55,7 +56,27 @@ Public Class ExportTests
             Assert.Equal("Bestand", blatt.Cell("A1").GetString())
             ' Frau 1950, Alter 76 in row 43; Mann 1960 (Alter 66) is not in this run.
             Assert.Equal({1.0, 0}, {blatt.Cell("C43").GetDouble(), blatt.Cell("C53").GetDouble()})
+            ' The active sheet is not Tabelle1 and stays empty.
+            Assert.Empty(mappe.Worksheet("Daten").CellsUsed())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Exportieren_gesperrteDateiMeldetFehler()
+        Assert.Empty(Exportieren("Stadt Beispielhausen"))
+        Dim vorher As Byte() = IO.File.ReadAllBytes(datei)
+        Using sperre As New IO.FileStream(datei, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            Assert.StartsWith("Fehler beim Speichern der Datei '" & datei & "': ", Assert.Single(Exportieren("Zweckverband Nord")))
+        End Using
+        Assert.Equal(vorher, IO.File.ReadAllBytes(datei))
+    End Sub
+
+    <Fact>
+    Public Sub Exportieren_ohneStartjahrMeldetFehler()
+        Assert.Empty(Exportieren("Stadt Beispielhausen"))
+        Feld(f, "Panel2", "txtStartjahr").Text = ""
+        Assert.Single(Meldungen(Sub() CType(Feld(f, "Panel4", "btnExport"), Button).PerformClick(), datei))
+        Assert.True(f.Enabled)
     End Sub
 
     <Fact>
