@@ -190,6 +190,7 @@ Module Export
         ev.Graphics.DrawString(line, font, System.Drawing.Brushes.Black, leftMargin, yPosition, New StringFormat)
 
         count += 1
+        font.Dispose()
         font = New System.Drawing.Font("Arial", 10)
 
         Do While count < linesPerPage
@@ -209,6 +210,7 @@ Module Export
             count += 1
 
         Loop
+        font.Dispose()
 
         ' The print loop calls this handler again while rows remain, and the next page continues
         ' at the module-level row.
@@ -265,7 +267,7 @@ Module Export
         '----- Spaltentitel eintragen -----
         stReturn = "<HTML><BODY><TABLE Border=1><TR>"
         For i1 = 0 To UBound(header)
-            stReturn = stReturn + "<TH><B>" & header(i1) & "</B></TH>"
+            stReturn = stReturn + "<TH><B>" & System.Net.WebUtility.HtmlEncode(header(i1)) & "</B></TH>"
         Next
         stReturn &= "</TR>"
 
@@ -273,7 +275,7 @@ Module Export
             secondHalf &= "<TR>"
             For j1 = 0 To UBound(table, 2)
                 secondHalf += "<TD>"
-                secondHalf += table(i1, j1)
+                secondHalf += System.Net.WebUtility.HtmlEncode(table(i1, j1))
                 secondHalf += "</TD>"
 
             Next j1

@@ -50,7 +50,7 @@ Module indivRichttafeln
     Friend Sub addRTtoList(ByVal rtName As String)
         Dim e As IEnumerator = irt.GetEnumerator
         Do While e.MoveNext
-            If e.Current.ToString = rtName Then Return
+            If String.Compare(e.Current.ToString, rtName, True) = 0 Then Return
         Loop
         ' The key is "i" plus the name, the same form deleteRTfromList removes.
         irt.Add(rtName, "i" & rtName)
