@@ -84,10 +84,7 @@ Public Class ExcelRange
         Me.zelle = zelle
     End Sub
 
-    Public Property Value As Object
-        Get
-            Return zelle.Value
-        End Get
+    Public WriteOnly Property Value As Object
         Set(ByVal value As Object)
             zelle.Value = value
         End Set
