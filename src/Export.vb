@@ -7,14 +7,14 @@ Module Export
     Friend Sub exportToExcel(filePath As String, header() As String, table(,) As String, heubeckHinweis As String)
         On Error Resume Next
         Dim excelanwendung As Object
-        Dim Datei1 As Object
+        Dim arbeitsmappe As Object
         Dim i1 As Integer
-        Dim neueMappeIstGeoeffnet As Boolean
+        Dim vorhandeneMappe As Boolean
         Dim columnoffset As Integer
         Dim lineoffset As Integer
-        Dim AllgTafel1 As Object = Nothing
+        Dim tabelle1 As Object = Nothing
         Dim j1 As Integer
-        Dim tabDarstellung As Object
+        Dim zelle As Object
         Dim startTime As Date
 
         columnoffset = 1
@@ -30,15 +30,15 @@ Module Export
 
         If Dir(filePath) = "" Then
             ' dann ist diese Mappe noch NICHT geöffnet
-            Datei1 = excelanwendung.Workbooks.Add
-            neueMappeIstGeoeffnet = False
+            arbeitsmappe = excelanwendung.Workbooks.Add
+            vorhandeneMappe = False
         Else
-            Datei1 = excelanwendung.Workbooks.Open(filePath)
-            neueMappeIstGeoeffnet = True
+            arbeitsmappe = excelanwendung.Workbooks.Open(filePath)
+            vorhandeneMappe = True
         End If
 
 
-        If IsNothing(Datei1) = True Then
+        If IsNothing(arbeitsmappe) = True Then
             MsgBox("Excel konnte nicht geöffnet werden", MsgBoxStyle.Information, Baustein.header)
             excelanwendung.Application.Quit()
             Exit Sub
@@ -48,7 +48,7 @@ Module Export
         startTime = Now
         ' Waits at most 5 seconds for the workbook to report a worksheet and continues either way.
         Do
-            i1 = Datei1.Worksheets.Count
+            i1 = arbeitsmappe.Worksheets.Count
             If i1 > 0 Then
                 Exit Do
             ElseIf Now > DateAdd(DateInterval.Second, 5, startTime) Then
@@ -56,18 +56,18 @@ Module Export
             End If
 
         Loop
-        For Each tab As Object In Datei1.Worksheets
+        For Each blatt As Object In arbeitsmappe.Worksheets
             ' This is a substring match, so a sheet whose name only contains Tabelle1 also counts.
             ' The first match in sheet order is used.
-            If tab.Name.ToString.IndexOf("Tabelle1") > -1 Then
-                AllgTafel1 = tab
+            If blatt.Name.ToString.IndexOf("Tabelle1") > -1 Then
+                tabelle1 = blatt
                 Exit For
             End If
         Next
-        If AllgTafel1 Is Nothing Then
+        If tabelle1 Is Nothing Then
             MessageBox.Show("Keine Tabelle1 in der gewählten Arbeitsmappe gefunden!")
             ' Closes without saving and quits so no Excel instance is left running.
-            Datei1.Close(False)
+            arbeitsmappe.Close(False)
             excelanwendung.Application.Quit()
             Exit Sub
         End If
@@ -75,9 +75,9 @@ Module Export
 
         '----- Spaltentitel eintragen -----
         For i1 = 0 To UBound(header)
-            tabDarstellung = AllgTafel1.Cells(1 + lineoffset, i1 + 1 + columnoffset)
-            tabDarstellung.Value = header(i1)
-            tabDarstellung = Nothing
+            zelle = tabelle1.Cells(1 + lineoffset, i1 + 1 + columnoffset)
+            zelle.Value = header(i1)
+            zelle = Nothing
 
 
         Next
@@ -94,12 +94,12 @@ Module Export
             For j1 = 0 To UBound(table, 2)
                 ' Data starts at row 4, directly below the titles in row 3. Both start in column B
                 ' because of the two offsets.
-                tabDarstellung = AllgTafel1.Cells(i1 + 2 + lineoffset, j1 + 1 + columnoffset)
+                zelle = tabelle1.Cells(i1 + 2 + lineoffset, j1 + 1 + columnoffset)
                 ' Numbers are written rounded to two places, any other value (text, a date, an
                 ' empty value) as it stands.
-                If IsNumeric(table(i1, j1)) Then tabDarstellung.Value = Math.Round(CSng(table(i1, j1)), 2) Else tabDarstellung.Value = table(i1, j1)
+                If IsNumeric(table(i1, j1)) Then zelle.Value = Math.Round(CSng(table(i1, j1)), 2) Else zelle.Value = table(i1, j1)
                 globfrmBestand.pg.Value += 1
-                tabDarstellung = Nothing
+                zelle = Nothing
             Next
         Next
 
@@ -107,28 +107,28 @@ Module Export
         ' After the loop i1 is one past the last row index, so the note lands in the row below the
         ' data. With 3 rows, i1 = 3 and the note goes to row 3 + 2 + 2 = 7, below data rows 4 to
         ' 6.
-        tabDarstellung = AllgTafel1.Cells(i1 + 2 + lineoffset, 1 + columnoffset)
-        tabDarstellung.Value = heubeckHinweis
+        zelle = tabelle1.Cells(i1 + 2 + lineoffset, 1 + columnoffset)
+        zelle.Value = heubeckHinweis
         ' Only a workbook created here gets this font. An existing file keeps its own formatting.
-        If neueMappeIstGeoeffnet = False Then
+        If vorhandeneMappe = False Then
             ' nicht fett, Tahoma 8 Punkt
-            tabDarstellung.Font.Bold = False
-            tabDarstellung.Font.Name = "Tahoma"
-            tabDarstellung.Font.Size = 8
+            zelle.Font.Bold = False
+            zelle.Font.Name = "Tahoma"
+            zelle.Font.Size = 8
         End If
 
-        tabDarstellung = Nothing
+        zelle = Nothing
 
 
         Err.Clear()
-        If neueMappeIstGeoeffnet = True Then
-            Datei1.Save()
+        If vorhandeneMappe = True Then
+            arbeitsmappe.Save()
         Else
-            Datei1.SaveAs(filePath)
+            arbeitsmappe.SaveAs(filePath)
         End If
         If Err.Number <> 0 Then show_msg("Fehler beim Speichern der Datei '" & filePath & "': " & Err.Description, Nothing, True, MsgBoxStyle.Exclamation)
 
-        Datei1.Close()
+        arbeitsmappe.Close()
         excelanwendung.Application.Quit()
 
     End Sub
@@ -254,10 +254,10 @@ Module Export
         Dim i1 As Integer
         Dim j1 As Integer
 
-        Dim stReturn As String
+        Dim kopf As String
         Dim endString As String
         Dim fileWriter As System.IO.StreamWriter
-        Dim htmlstType As String
+        Dim html As String
         Dim secondHalf As String = ""
 
         If filePath.Length = 0 Then
@@ -265,11 +265,11 @@ Module Export
         End If
 
         '----- Spaltentitel eintragen -----
-        stReturn = "<HTML><BODY><TABLE Border=1><TR>"
+        kopf = "<HTML><BODY><TABLE Border=1><TR>"
         For i1 = 0 To UBound(header)
-            stReturn = stReturn + "<TH><B>" & System.Net.WebUtility.HtmlEncode(header(i1)) & "</B></TH>"
+            kopf = kopf + "<TH><B>" & System.Net.WebUtility.HtmlEncode(header(i1)) & "</B></TH>"
         Next
-        stReturn &= "</TR>"
+        kopf &= "</TR>"
 
         For i1 = 0 To UBound(table, 1)
             secondHalf &= "<TR>"
@@ -286,11 +286,11 @@ Module Export
         endString = "</TABLE>" & _
                 "</BODY></HTML>"
 
-        htmlstType = stReturn & secondHalf & endString
+        html = kopf & secondHalf & endString
 
         ' An existing file at this path is overwritten.
         fileWriter = System.IO.File.CreateText(filePath)
-        fileWriter.WriteLine(htmlstType)
+        fileWriter.WriteLine(html)
         fileWriter.Close()
     End Sub
 
