@@ -2,7 +2,7 @@ Imports System.IO
 
 Module BestandsEntwicklung
 
-    Private gebJahr As New Collection
+    Private richttafelCache As New Collection
 
     Private WithEvents cmbMandant As ComboBox
     Private table(,) As String 'für DataGridView
@@ -28,7 +28,7 @@ Module BestandsEntwicklung
     Private WithEvents btnOK As Button
     Private WithEvents cmbRichttafel As ComboBox
 
-    Private WithEvents DataGridView1 As DataGridView
+    Private WithEvents grdBestandsHoch As DataGridView
 
 
 
@@ -53,30 +53,30 @@ Module BestandsEntwicklung
         End Select
     End Sub
 
-    Friend Sub MitgliederEntwicklung_Load(tabBestandsentwicklung As frmBestand)
+    Friend Sub MitgliederEntwicklung_Load(formular As frmBestand)
         Dim col As Collection = indivRichttafeln.getIndivRichttafeln()
         Dim cEnumerator As IEnumerator = col.GetEnumerator()
 
 
         ' Controls are found by name inside their panels; if a control is renamed or moved to
         ' another panel, the field stays Nothing.
-        cmbMandant = tabBestandsentwicklung.Controls("Panel3").Controls("cmbMandantBE")
-        txtStartjahr = tabBestandsentwicklung.Controls("Panel2").Controls("txtStartjahr")
-        txtKorrFaktor = tabBestandsentwicklung.Controls("Panel2").Controls("txtKorrFaktor")
+        cmbMandant = formular.Controls("Panel3").Controls("cmbMandantBE")
+        txtStartjahr = formular.Controls("Panel2").Controls("txtStartjahr")
+        txtKorrFaktor = formular.Controls("Panel2").Controls("txtKorrFaktor")
 
-        txtZugangAnzM = tabBestandsentwicklung.Controls("Panel1").Controls("txtZugangAnzM")
-        txtZugangAlterM = tabBestandsentwicklung.Controls("Panel1").Controls("txtZugangAlterM")
+        txtZugangAnzM = formular.Controls("Panel1").Controls("txtZugangAnzM")
+        txtZugangAlterM = formular.Controls("Panel1").Controls("txtZugangAlterM")
 
-        txtZugangAnzw = tabBestandsentwicklung.Controls("Panel5").Controls("txtZugangAnzw")
-        txtZugangAlterw = tabBestandsentwicklung.Controls("Panel5").Controls("txtZugangAlterw")
+        txtZugangAnzw = formular.Controls("Panel5").Controls("txtZugangAnzw")
+        txtZugangAlterw = formular.Controls("Panel5").Controls("txtZugangAlterw")
 
-        btnExport = tabBestandsentwicklung.Controls("Panel4").Controls("btnExport")
-        btnOK = tabBestandsentwicklung.Controls("Panel4").Controls("btnOK")
+        btnExport = formular.Controls("Panel4").Controls("btnExport")
+        btnOK = formular.Controls("Panel4").Controls("btnOK")
 
-        cmbRichttafel = tabBestandsentwicklung.Controls("Panel3").Controls("cmbRichttafel")
-        DataGridView1 = frmBestand.grdBestandsHoch
+        cmbRichttafel = formular.Controls("Panel3").Controls("cmbRichttafel")
+        grdBestandsHoch = frmBestand.grdBestandsHoch
 
-        txtAnzJahre = tabBestandsentwicklung.Controls("pnlMISC").Controls("txtAnzJahre")
+        txtAnzJahre = formular.Controls("pnlMISC").Controls("txtAnzJahre")
 
         ' The start year defaults to the current year.
         txtStartjahr.Text = Year(Now)
@@ -102,7 +102,7 @@ Module BestandsEntwicklung
 
 
     ''' <summary>
-    ''' Loads the selected table once into the module-wide cache gebJahr, which keeps its contents
+    ''' Loads the selected table once into the module-wide richttafelCache, which keeps its contents
     ''' between runs. Generation tables are stored as one 116-value array per sex and capped birth
     ''' year. Period tables are stored as one entry per sex and age, plus an empty marker entry
     ''' under the table name meaning "already loaded". Collection.Add throws on a duplicate key, so
@@ -138,7 +138,7 @@ Module BestandsEntwicklung
                 Else
                     schluessel = "2018W" & richttafelJahr
                 End If
-                If gebJahr.Contains(schluessel & richttafel) = True Then Exit Sub
+                If richttafelCache.Contains(schluessel & richttafel) = True Then Exit Sub
                 jahrestabelle = New clsMultiDS("Select fldqsg,fldqsr,flds from " & schluessel & " order by flds",
                                             schluessel, hprhnConn, False, ,
                                             True)
@@ -150,7 +150,7 @@ Module BestandsEntwicklung
                         richttafelWert(datarow("flds")) = datarow("fldqsr")
                     End If
                 Next datarow
-                gebJahr.Add(richttafelWert, schluessel & richttafel)
+                richttafelCache.Add(richttafelWert, schluessel & richttafel)
             Case "Heubeck2005G".ToLower
                 maxGebJahrHPRHN = 2015
                 If Year(gebDat) > maxGebJahrHPRHN Then
@@ -164,50 +164,50 @@ Module BestandsEntwicklung
                 Else
                     schluessel = "W" & richttafelJahr
                 End If
-                If gebJahr.Contains(schluessel & richttafel) = True Then Exit Sub
+                If richttafelCache.Contains(schluessel & richttafel) = True Then Exit Sub
                 jahrestabelle = New clsMultiDS("Select fldqsgr,flds from " & schluessel & " order by flds",
                                             schluessel, hprhnConn, False, ,
                                             True)
                 For Each datarow As DataRow In jahrestabelle.get_DataTable(schluessel).Rows
                     richttafelWert(datarow("flds")) = datarow("fldqsgr")
                 Next datarow
-                gebJahr.Add(richttafelWert, schluessel & richttafel)
+                richttafelCache.Add(richttafelWert, schluessel & richttafel)
 
             Case "Heubeck1998".ToLower
-                If gebJahr.Contains("Heubeck1998") = True Then Exit Sub
+                If richttafelCache.Contains("Heubeck1998") = True Then Exit Sub
                 jahrestabelle = New clsMultiDS("Select Jahr,qyg,qxg from Heubeck1998",
                                             "Heubeck1998", hprhnConn, False, ,
                                             True)
                 For Each datarow As DataRow In jahrestabelle.get_DataTable("Heubeck1998").Rows
                     ' The Jahr column is used as the age index, and addierePerson looks up
                     ' "M1998"/"W1998" & age.
-                    gebJahr.Add(datarow("qyg"), "W1998" & datarow("Jahr"))
-                    gebJahr.Add(datarow("qxg"), "M1998" & datarow("Jahr"))
+                    richttafelCache.Add(datarow("qyg"), "W1998" & datarow("Jahr"))
+                    richttafelCache.Add(datarow("qxg"), "M1998" & datarow("Jahr"))
                 Next datarow
-                gebJahr.Add("", "Heubeck1998")
+                richttafelCache.Add("", "Heubeck1998")
 
             Case "Demosterbetafel".ToLower, "Demorichttafel".ToLower
-                If gebJahr.Contains("DemoRichttafel") = True Then Exit Sub
+                If richttafelCache.Contains("DemoRichttafel") = True Then Exit Sub
                 jahrestabelle = New clsMultiDS("Select Jahr,qyg,qxg from DemoRichttafel",
                                             "DemoRichttafel", hprhnConn, False, ,
                                             True)
                 For Each datarow As DataRow In jahrestabelle.get_DataTable("DemoRichttafel").Rows
-                    gebJahr.Add(datarow("qyg"), "WDR" & datarow("Jahr"))
-                    gebJahr.Add(datarow("qxg"), "MDR" & datarow("Jahr"))
+                    richttafelCache.Add(datarow("qyg"), "WDR" & datarow("Jahr"))
+                    richttafelCache.Add(datarow("qxg"), "MDR" & datarow("Jahr"))
                 Next datarow
-                gebJahr.Add("", "DemoRichttafel")
+                richttafelCache.Add("", "DemoRichttafel")
             Case Else
                 ' Any other name is an individual table, read over hpr5db2Conn from a table of
                 ' that name.
-                If gebJahr.Contains(richttafel) = True Then Exit Sub
+                If richttafelCache.Contains(richttafel) = True Then Exit Sub
                 jahrestabelle = New clsMultiDS("Select Jahr,qyg,qxg from " & richttafel,
                                                richttafel, hpr5db2Conn, False, ,
                                                True)
                 For Each datarow As DataRow In jahrestabelle.get_DataTable(richttafel).Rows
-                    gebJahr.Add(datarow("qyg"), "W" & richttafel & datarow("Jahr"))
-                    gebJahr.Add(datarow("qxg"), "M" & richttafel & datarow("Jahr"))
+                    richttafelCache.Add(datarow("qyg"), "W" & richttafel & datarow("Jahr"))
+                    richttafelCache.Add(datarow("qxg"), "M" & richttafel & datarow("Jahr"))
                 Next datarow
-                gebJahr.Add("", richttafel)
+                richttafelCache.Add("", richttafel)
 
         End Select
     End Sub
@@ -358,30 +358,29 @@ Module BestandsEntwicklung
                 Next i
 
 
-                DataGridView1.Columns.Clear()
+                grdBestandsHoch.Columns.Clear()
 
-                DataGridView1.Columns.Add("Alter", "Alter")
-                DataGridView1.Columns(0).SortMode = DataGridViewColumnSortMode.NotSortable
-                DataGridView1.Columns(0).Width = 34
+                grdBestandsHoch.Columns.Add("Alter", "Alter")
+                grdBestandsHoch.Columns(0).SortMode = DataGridViewColumnSortMode.NotSortable
+                grdBestandsHoch.Columns(0).Width = 34
 
                 ' One column per year from startJahr to startJahr+anzJahre; Add returns the new
                 ' column index.
                 For i = startJahr To anzJahre + startJahr
 
 
-                    Dim c = DataGridView1.Columns
-                    col = c.Add("Jahr" & i, i)
+                    col = grdBestandsHoch.Columns.Add("Jahr" & i, i)
 
-                    DataGridView1.Columns(col).SortMode = DataGridViewColumnSortMode.NotSortable
-                    DataGridView1.Columns(col).Width = 42
+                    grdBestandsHoch.Columns(col).SortMode = DataGridViewColumnSortMode.NotSortable
+                    grdBestandsHoch.Columns(col).Width = 42
 
                 Next i
 
-                DataGridView1.Columns.Item(1).Width = 34
+                grdBestandsHoch.Columns.Item(1).Width = 34
 
                 ' Rows 0-115 mirror table, row 116 stays empty and row 117 takes the column
                 ' totals.
-                DataGridView1.Rows.Add(118)
+                grdBestandsHoch.Rows.Add(118)
 
                 For col = 0 To anzJahre + 1
                     For i = 0 To 115
@@ -398,9 +397,9 @@ Module BestandsEntwicklung
                         ' A value drops below zero when q times korrFaktor exceeds 1, and it is
                         ' shown as 0,00.
                         If table(i, col) < 0 Then
-                            DataGridView1.Rows(i).Cells(col).Value = "0,00"
+                            grdBestandsHoch.Rows(i).Cells(col).Value = "0,00"
                         Else
-                            DataGridView1.Rows(i).Cells(col).Value = table(i, col)
+                            grdBestandsHoch.Rows(i).Cells(col).Value = table(i, col)
                         End If
                     Next i
 
@@ -412,7 +411,7 @@ Module BestandsEntwicklung
                         menge = menge + table(i, col)
                     Next i
 
-                    DataGridView1.Rows(117).Cells(col).Value = runden(menge, 2)
+                    grdBestandsHoch.Rows(117).Cells(col).Value = runden(menge, 2)
                 Next col
 
                 btnExport.Enabled = True
@@ -435,7 +434,7 @@ Module BestandsEntwicklung
                 Cursor.Current = Cursors.Default
                 globfrmBestand.Enabled = True
             End Try
-            DataGridView1.EndEdit()
+            grdBestandsHoch.EndEdit()
         Catch e2 As Exception
             MsgBox("Fehler in Zeile 362: " & e2.Message & vbNewLine & e2.StackTrace, MsgBoxStyle.Information, "QUALELIO Pensionsrückstellung Bestandshochrechnung")
 
@@ -485,7 +484,7 @@ Module BestandsEntwicklung
                             ' "m"/"w" taken from geschlecht finds the "2018M…"/"2018W…" array
                             ' stored by ladeRichttafel. The factor 1 - q·korrFaktor turns this
                             ' year's count into next year's survivors.
-                            wert = wert * (1 - gebJahr("2018" + geschlecht.Substring(0, 1) & richttafelJahr & cmbRichttafel.Text)(i) * korrFaktor)
+                            wert = wert * (1 - richttafelCache("2018" + geschlecht.Substring(0, 1) & richttafelJahr & cmbRichttafel.Text)(i) * korrFaktor)
                         Catch e As Exception
 
                         End Try
@@ -496,7 +495,7 @@ Module BestandsEntwicklung
                         End If
                         Try
 
-                            wert = wert * (1 - gebJahr(geschlecht.Substring(0, 1) & richttafelJahr & cmbRichttafel.Text)(i) * korrFaktor)
+                            wert = wert * (1 - richttafelCache(geschlecht.Substring(0, 1) & richttafelJahr & cmbRichttafel.Text)(i) * korrFaktor)
 
                         Catch e As Exception
 
@@ -504,22 +503,22 @@ Module BestandsEntwicklung
 
                     Case "Heubeck1998".ToLower
                         If geschlecht = "männlich" Then
-                            wert = wert * (1 - gebJahr("M1998" & CStr(i)) * korrFaktor)
+                            wert = wert * (1 - richttafelCache("M1998" & CStr(i)) * korrFaktor)
                         Else
-                            wert = wert * (1 - gebJahr("W" & "1998" & CStr(i)) * korrFaktor)
+                            wert = wert * (1 - richttafelCache("W1998" & CStr(i)) * korrFaktor)
                         End If
 
                     Case "Demosterbetafel".ToLower, "Demorichttafel".ToLower
                         If geschlecht = "männlich" Then
-                            wert = wert * (1 - gebJahr("MDR" & CStr(i)) * korrFaktor)
+                            wert = wert * (1 - richttafelCache("MDR" & CStr(i)) * korrFaktor)
                         Else
-                            wert = wert * (1 - gebJahr("WDR" & CStr(i)) * korrFaktor)
+                            wert = wert * (1 - richttafelCache("WDR" & CStr(i)) * korrFaktor)
                         End If
                     Case Else
                         If geschlecht = "männlich" Then
-                            wert = wert * (1 - gebJahr("M" & cmbRichttafel.Text & CStr(i)) * korrFaktor)
+                            wert = wert * (1 - richttafelCache("M" & cmbRichttafel.Text & CStr(i)) * korrFaktor)
                         Else
-                            wert = wert * (1 - gebJahr("W" & cmbRichttafel.Text & CStr(i)) * korrFaktor)
+                            wert = wert * (1 - richttafelCache("W" & cmbRichttafel.Text & CStr(i)) * korrFaktor)
                         End If
                 End Select
 
@@ -540,14 +539,14 @@ Module BestandsEntwicklung
 
         Dim startJahr As Integer
         Dim anzJahre As Integer
-        'Setzen der Spaltenköpfe DataGridView1
+        'Setzen der Spaltenköpfe grdBestandsHoch
         Dim columnHeadings As String()
         Dim msg As String
         Dim xlsName As String
         ' Recovers anzJahre from the grid: one "Alter" column plus anzJahre+1 year columns. The
         ' export therefore needs btnOK to have filled the grid, which is why btnExport stays
         ' disabled until then.
-        anzJahre = DataGridView1.ColumnCount - 2
+        anzJahre = grdBestandsHoch.ColumnCount - 2
         ReDim columnHeadings(anzJahre + 1)
 
         msg = ""
@@ -636,9 +635,6 @@ Module BestandsEntwicklung
 
         If Not IsNumeric(txtZugangAnzM.Text) Then
             txtZugangAnzM.Text = ""
-        Else
-            txtZugangAnzM.Text = txtZugangAnzM.Text
-
         End If
     End Sub
 
@@ -649,9 +645,6 @@ Module BestandsEntwicklung
 
         If Not IsNumeric(txtZugangAnzw.Text) Then
             txtZugangAnzw.Text = ""
-        Else
-            txtZugangAnzw.Text = txtZugangAnzw.Text
-
         End If
     End Sub
 
