@@ -13,14 +13,14 @@ Module General
         ' Segments are split on ";" and the first segment that starts with key, ignoring case,
         ' wins. The match is a prefix match, so key "Liz" also matches "Lizenz=...". A segment
         ' with a leading space does not match.
-        Dim Zeile() As String = iniStr.Split(CChar(";"))
+        Dim Zeile() As String = iniStr.Split(";"c)
 
         For i As Integer = 0 To Zeile.Length - 1
             If Zeile(i).StartsWith(key, StringComparison.CurrentCultureIgnoreCase) Then
                 If Zeile(i).IndexOf("=") > -1 Then
                     ' Returns only the text between the first and second "=". A segment without
                     ' "=" is returned whole, key included.
-                    Return Zeile(i).Split(CChar("="))(1)
+                    Return Zeile(i).Split("="c)(1)
                 Else
                     Return Zeile(i)
                 End If
@@ -185,7 +185,7 @@ Module General
                 Case "System.DateTime", "System.Boolean"
                     Return 10
                 Case Else
-                    Return CInt(CStr(dr.Item("ColumnSize").ToString))
+                    Return CInt(dr.Item("ColumnSize").ToString)
             End Select
         Catch ex As Exception
             ' A field not in the schema, or a ColumnSize that is not a number, ends here with the
@@ -228,7 +228,6 @@ Module General
 
     Friend Sub setRegValue(ByVal subKey As String, ByVal key As String, ByVal value As String)
         Dim k As Microsoft.Win32.RegistryKey
-        Dim tmp As Object
         Try
             If subKey = "Software\Qualelio Information GmbH\Pensionsrückstellung V.6.5\Application" Then
                 k = My.Computer.Registry.CurrentUser.OpenSubKey(subKey, True)
@@ -248,7 +247,6 @@ Module General
                 ' Other subKeys are ignored without a message.
                 Return
             End If
-            tmp = k.GetValue(key)
             k.SetValue(key, value)
             k.Close()
         Catch ex As Exception

@@ -13,7 +13,7 @@ Module indivRichttafeln
                 For Each dr As DataRow In rt.Rows
                     ' Appending "" turns DBNull into "".
                     name = (dr("Name") & "")
-                    If name.ToString.Length > 0 Then
+                    If name.Length > 0 Then
                         Select Case name.ToLower
                             Case "heubeck2005g"
                             Case "heubeck1998"

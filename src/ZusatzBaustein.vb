@@ -9,32 +9,26 @@ Module ZusatzBaustein
     ''' </summary>
     Friend Function setDatabasesPathHPR() As Boolean
         'Muster: "....\DATA\hpr5.mdb"
-        Dim d3 As String = ""
-        Dim d33 As String = ""
-        Dim rtn As String
-        Dim t As String = "hpr5db2"
-        Dim tn As String = "hprhn"
-        Dim user As String
+        Dim rt As String = "hpr5db2"
+        Dim rtn As String = "hprhn"
 
         On Error GoTo err_
-
-        rtn = "hpr5.mdb"
 
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         GlobalVars.crx_lib = General.getProgramData()
         GlobalVars.data_lib = GlobalVars.crx_lib & "\Daten"
 
-        GlobalVars.DATA_MDB_RT = GlobalVars.data_lib & "\" & t & ".accdb"
-        GlobalVars.DATA_MDB_RTN = GlobalVars.data_lib & "\" & tn & ".accdb"
+        GlobalVars.DATA_MDB_RT = GlobalVars.data_lib & "\" & rt & ".accdb"
+        GlobalVars.DATA_MDB_RTN = GlobalVars.data_lib & "\" & rtn & ".accdb"
 
         ' The fallback is chosen separately for each database, so one can be .accdb and the other
         ' .mdb.
         If Not File.Exists(GlobalVars.DATA_MDB_RT) Then
-            GlobalVars.DATA_MDB_RT = GlobalVars.data_lib & "\" & t & ".mdb"
+            GlobalVars.DATA_MDB_RT = GlobalVars.data_lib & "\" & rt & ".mdb"
         End If
         If Not File.Exists(GlobalVars.DATA_MDB_RTN) Then
-            GlobalVars.DATA_MDB_RTN = GlobalVars.data_lib & "\" & tn & ".mdb"
+            GlobalVars.DATA_MDB_RTN = GlobalVars.data_lib & "\" & rtn & ".mdb"
         End If
 
         globfrmBestand.StatusStripDatenbank.Text = GlobalVars.DATA_MDB

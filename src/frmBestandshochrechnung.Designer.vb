@@ -33,7 +33,7 @@ Partial Class frmBestand
         Dim Label17 As System.Windows.Forms.Label
         Dim Label18 As System.Windows.Forms.Label
         Dim Label26 As System.Windows.Forms.Label
-        Dim mnuViewBestand As System.Windows.Forms.ToolStripMenuItem
+        Dim mnuProgramm As System.Windows.Forms.ToolStripMenuItem
         Dim mnuBeenden As System.Windows.Forms.ToolStripMenuItem
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmBestand))
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
@@ -60,7 +60,7 @@ Partial Class frmBestand
         Me.txtZugangAlterM = New System.Windows.Forms.TextBox()
         Me.txtZugangAnzM = New System.Windows.Forms.TextBox()
         Me.grdBestandsHoch = New System.Windows.Forms.DataGridView()
-        mnuViewBestand = New System.Windows.Forms.ToolStripMenuItem()
+        mnuProgramm = New System.Windows.Forms.ToolStripMenuItem()
         mnuBeenden = New System.Windows.Forms.ToolStripMenuItem()
         Label10 = New System.Windows.Forms.Label()
         Label11 = New System.Windows.Forms.Label()
@@ -83,12 +83,12 @@ Partial Class frmBestand
         CType(Me.grdBestandsHoch, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'mnuViewBestand
+        'mnuProgramm
         '
-        mnuViewBestand.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {mnuBeenden})
-        mnuViewBestand.Name = "mnuProgramm"
-        mnuViewBestand.Size = New System.Drawing.Size(91, 24)
-        mnuViewBestand.Text = "&Programm"
+        mnuProgramm.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {mnuBeenden})
+        mnuProgramm.Name = "mnuProgramm"
+        mnuProgramm.Size = New System.Drawing.Size(91, 24)
+        mnuProgramm.Text = "&Programm"
         '
         'mnuBeenden
         '
@@ -218,7 +218,7 @@ Partial Class frmBestand
         'MenuStrip1
         '
         Me.MenuStrip1.ImageScalingSize = New System.Drawing.Size(20, 20)
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {mnuViewBestand})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {mnuProgramm})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1085, 28)

@@ -34,7 +34,7 @@ Option Explicit On
             isEntwUmgebung = False
         End Try
 
-        Dim args As String = Microsoft.VisualBasic.Command().ToString
+        Dim args As String = Microsoft.VisualBasic.Command()
         Dim arguments() As String = args.Split(";"c)
 
         globfrmBestand = Me
